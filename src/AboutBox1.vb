@@ -33,7 +33,7 @@ Public NotInheritable Class AboutBox1
 
         My.Computer.Network.DownloadFile( _
         "http://updates.example/checkingForUpdates/updates.ini", _
-        "Updates.ini", "UPDATE_USER_PLACEHOLDER", "UPDATE_PASSWORD_PLACEHOLDER")
+        "updates.ini", "UPDATE_USER_PLACEHOLDER", "UPDATE_PASSWORD_PLACEHOLDER")
 
         If My.Computer.FileSystem.FileExists("updates.ini") Then
             updates_ini = My.Computer.FileSystem.ReadAllText("updates.ini").ToString.Split(Environment.NewLine + Environment.NewLine)

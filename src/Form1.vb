@@ -403,11 +403,11 @@ Public Class Form1
                     My.Computer.FileSystem.CreateDirectory(TextBox1.Text & "\previews_and_thumbnails\backup")
                     Dim getExistingThumbnailPath As String
                     For Each getExistingThumbnailPath In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\")
-                        ' Strings.Right keeps the file name with its leading backslash, e.g.
+                        ' Strings.Right keeps the file name with its leading separator, e.g.
                         ' "\thumb-a.jpg.jpg", which is appended straight onto the backup folder
                         ' path. Overwrite is on, so an older backup with the same name is
                         ' replaced. Only top-level files move; the backup folder itself stays.
-                        My.Computer.FileSystem.MoveFile(getExistingThumbnailPath, TextBox1.Text & "\previews_and_thumbnails\backup" & Strings.Right(getExistingThumbnailPath, getExistingThumbnailPath.Length - getExistingThumbnailPath.LastIndexOf("\")), True)
+                        My.Computer.FileSystem.MoveFile(getExistingThumbnailPath, TextBox1.Text & "\previews_and_thumbnails\backup" & Strings.Right(getExistingThumbnailPath, getExistingThumbnailPath.Length - getExistingThumbnailPath.LastIndexOf(IO.Path.DirectorySeparatorChar)), True)
                     Next
                 End If
                 If selectedTemplate = "Terayon" Then
@@ -712,7 +712,7 @@ Public Class Form1
                     totalExistingFileSize = totalExistingFileSize / 1024
                     incrementalSpace = " Mega Bytes (MB)."
                 End If
-                If totalExistingFileSize > 1024 Then
+                If totalFileSize > 1024 Then
                     totalFileSize = totalFileSize / 1024
                     totalExistingFileSize = totalExistingFileSize / 1024
                     incrementalSpace = " Giga Bytes (GB)."
@@ -755,7 +755,7 @@ Public Class Form1
 
                     Dim getBackupThumbnailPath As String
                     For Each getBackupThumbnailPath In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\backup")
-                        My.Computer.FileSystem.MoveFile(getBackupThumbnailPath, TextBox1.Text & "\previews_and_thumbnails" & Strings.Right(getBackupThumbnailPath, getBackupThumbnailPath.Length - getBackupThumbnailPath.LastIndexOf("\")), True)
+                        My.Computer.FileSystem.MoveFile(getBackupThumbnailPath, TextBox1.Text & "\previews_and_thumbnails" & Strings.Right(getBackupThumbnailPath, getBackupThumbnailPath.Length - getBackupThumbnailPath.LastIndexOf(IO.Path.DirectorySeparatorChar)), True)
                     Next
                     ' Cleared so the next run asks again; only the startup switch sets it without
                     ' a prompt.
