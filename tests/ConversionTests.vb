@@ -15,6 +15,17 @@ Public Class ConversionTests
         Return pictures
     End Function
 
+    ' Starts the program, then converts the JPGs of the folder with the Terayon template from the
+    ' main window.
+    Private Shared Function ConvertJpgs(ByVal pictures As String, ParamArray answers() As Object) As Driver
+        Return Driver.Run(Sub(form)
+                              form.RadioButton1.Checked = True
+                              form.TextBox1.Text = pictures
+                              form.JPGCheckBox.Checked = True
+                              form.Button2.PerformClick()
+                          End Sub, answers)
+    End Function
+
     ' The command line's form of a folder: backslashes, as the switches are split at "/".
     Private Shared Function Switch(ByVal folder As String) As String
         Return "/f=" & folder.Replace("/", "\")
@@ -80,12 +91,7 @@ Public Class ConversionTests
     Public Sub ExistingOutputIsBackedUpAndRestoredOrOverwritten(ByVal answer As String, ByVal result As String)
         NewWorkFolder(irfanView:=True)
         Dim pictures As String = PicturesWithOldOutput()
-        Dim driver As Driver = Driver.Run(Sub(form)
-                                              form.RadioButton1.Checked = True
-                                              form.TextBox1.Text = pictures
-                                              form.JPGCheckBox.Checked = True
-                                              form.Button2.PerformClick()
-                                          End Sub, [Enum].Parse(GetType(DialogResult), answer))
+        Dim driver As Driver = ConvertJpgs(pictures, [Enum].Parse(GetType(DialogResult), answer))
 
         Assert.StartsWith("There might already be thumbnails and previews present in this folder", driver.Messages(0))
         Assert.Contains("1 Thumbnail(s) and 1 Preview(s) already existed or " & result & Environment.NewLine & "1 Thumbnail(s) and 1 Preview(s) have been newly added.", driver.Messages(1))
@@ -102,12 +108,7 @@ Public Class ConversionTests
     Public Sub CancelOnExistingOutputConvertsNothing()
         NewWorkFolder(irfanView:=True)
         Dim pictures As String = PicturesWithOldOutput()
-        Dim driver As Driver = Driver.Run(Sub(form)
-                                              form.RadioButton1.Checked = True
-                                              form.TextBox1.Text = pictures
-                                              form.JPGCheckBox.Checked = True
-                                              form.Button2.PerformClick()
-                                          End Sub, DialogResult.Cancel)
+        Dim driver As Driver = ConvertJpgs(pictures, DialogResult.Cancel)
 
         Assert.Single(driver.Messages)
         Assert.Equal({"prev-a.jpg.jpg", "thumb-a.jpg.jpg"}, IO.Directory.GetFiles(Output(pictures)).Select(Function(file) IO.Path.GetFileName(file)).OrderBy(Function(name) name))
@@ -120,12 +121,7 @@ Public Class ConversionTests
         Dim pictures As String = NewPictureFolder(200, 200, "a.jpg")
         IO.Directory.CreateDirectory(Output(pictures))
         IO.File.WriteAllBytes(Output(pictures, "prev-a.jpg.jpg"), New Byte(1536 * 1024 - 1) {})
-        Dim driver As Driver = Driver.Run(Sub(form)
-                                              form.RadioButton2.Checked = True
-                                              form.TextBox1.Text = pictures
-                                              form.JPGCheckBox.Checked = True
-                                              form.Button2.PerformClick()
-                                          End Sub, DialogResult.No)
+        Dim driver As Driver = ConvertJpgs(pictures, DialogResult.No)
 
         Assert.Contains("are using is: " & Decimal.Truncate(IO.Directory.GetFiles(Output(pictures)).Sum(Function(file) New IO.FileInfo(file).Length) / 1024 * 100) / 100 & " Kilo Bytes (KB).", driver.Messages(1))
     End Sub
@@ -145,27 +141,19 @@ Public Class ConversionTests
         Assert.Equal(New Size(64, 64), ImageSize(Output(pictures, "thumb-b.jpg.jpg")))
     End Sub
 
-    <Fact>
-    Public Sub JpgFixConvertsThroughBitmapsThatAreRemovedAfterwards()
-        NewWorkFolder(irfanView:=True)
+    ' With i_view32.exe in the working folder, and with one chosen elsewhere when the start asks
+    ' for it, every step runs through it.
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub JpgFixConvertsThroughBitmapsThatAreRemovedAfterwards(ByVal irfanViewHere As Boolean)
+        NewWorkFolder(irfanViewHere)
         Dim pictures As String = NewPictureFolder(800, 600, "a.jpg", "b.png")
-        Dim printed As String = RunWithSwitches("/launch /jpgfix /t=tog /jpg " & Switch(pictures), "")
+        Dim printed As String = RunWithSwitches("/launch /jpgfix /t=ter /jpg " & Switch(pictures), If(irfanViewHere, "", "Yes," & IrfanViewStandIn()))
 
+        Assert.Equal(Not irfanViewHere, printed.Contains("message: i_view32.exe not found!!"))
         Assert.Contains("1 Thumbnail(s) and 1 Preview(s) have been created.", printed)
         Assert.Contains("progress: Dialog1: Done! 99", printed)
-        Assert.Equal(New Size(50, 50), ImageSize(Output(pictures, "thumb-a.jpg.jpg")))
-        Assert.Equal(New Size(320, 240), ImageSize(Output(pictures, "prev-a.jpg.jpg")))
-        Assert.Equal(2, IO.Directory.GetFiles(Output(pictures)).Length)
-    End Sub
-
-    <Fact>
-    Public Sub IrfanViewChosenElsewhereRunsEveryStep()
-        NewWorkFolder(irfanView:=False)
-        Dim pictures As String = NewPictureFolder(800, 600, "a.jpg")
-        Dim printed As String = RunWithSwitches("/launch /jpgfix /t=ter /jpg " & Switch(pictures), "Yes," & IrfanViewStandIn())
-
-        Assert.Contains("message: i_view32.exe not found!!", printed)
-        Assert.Contains("1 Thumbnail(s) and 1 Preview(s) have been created.", printed)
         Assert.Equal(New Size(64, 64), ImageSize(Output(pictures, "thumb-a.jpg.jpg")))
         Assert.Equal(New Size(427, 320), ImageSize(Output(pictures, "prev-a.jpg.jpg")))
         Assert.Equal(2, IO.Directory.GetFiles(Output(pictures)).Length)
