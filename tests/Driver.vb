@@ -145,9 +145,9 @@ Public Module Workspace
     Public Function NewPictureFolder(ByVal width As Integer, ByVal height As Integer, ParamArray names() As String) As String
         Dim folder As String = IO.Path.Combine(Environment.CurrentDirectory, "pics")
         IO.Directory.CreateDirectory(folder)
+        Dim formats As New Dictionary(Of String, Imaging.ImageFormat) From {{".jpg", Imaging.ImageFormat.Jpeg}, {".bmp", Imaging.ImageFormat.Bmp}, {".png", Imaging.ImageFormat.Png}}
         For Each name As String In names
             Using image As New Bitmap(width, height)
-                Dim formats As New Dictionary(Of String, Imaging.ImageFormat) From {{".jpg", Imaging.ImageFormat.Jpeg}, {".bmp", Imaging.ImageFormat.Bmp}, {".png", Imaging.ImageFormat.Png}}
                 image.Save(IO.Path.Combine(folder, name), formats(LCase(IO.Path.GetExtension(name))))
             End Using
         Next
