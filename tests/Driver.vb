@@ -162,13 +162,15 @@ Public Module Workspace
 
     ' Starts this assembly as a program (see Host) with the switches on its command line, in the
     ' current folder, and returns what it printed. Mono splits the arguments as a shell does, so
-    ' their backslashes are doubled.
+    ' their backslashes are doubled. HOME is the working folder, so that the file dialog does not
+    ' start in a folder that an earlier run left in Mono's settings (~/.mono) and that may be gone.
     Public Function RunWithSwitches(ByVal switches As String, ByVal answers As String) As String
         Dim start As New ProcessStartInfo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Tests.exe"), switches.Replace("\", "\\"))
         start.UseShellExecute = False
         start.RedirectStandardOutput = True
         start.WorkingDirectory = Environment.CurrentDirectory
         start.EnvironmentVariables("ANSWERS") = answers
+        start.EnvironmentVariables("HOME") = Environment.CurrentDirectory
         Using host As Process = Process.Start(start)
             Dim output As String = host.StandardOutput.ReadToEnd()
             Assert.True(host.WaitForExit(120000), "The program did not end.")
