@@ -31,24 +31,30 @@ Public NotInheritable Class AboutBox1
             My.Computer.FileSystem.DeleteFile("updates.ini")
         End If
 
-        My.Computer.Network.DownloadFile( _
-        "http://updates.example/checkingForUpdates/updates.ini", _
-        "updates.ini", "UPDATE_USER_PLACEHOLDER", "UPDATE_PASSWORD_PLACEHOLDER")
+        Try
+            My.Computer.Network.DownloadFile( _
+            "http://updates.example/checkingForUpdates/updates.ini", _
+            "updates.ini", "UPDATE_USER_PLACEHOLDER", "UPDATE_PASSWORD_PLACEHOLDER")
+        Catch ex As System.Net.WebException
+            MsgBox("The update server could not be reached." + Environment.NewLine + ex.Message, MsgBoxStyle.Critical)
+            Button1.Enabled = True
+            Exit Sub
+        End Try
 
         If My.Computer.FileSystem.FileExists("updates.ini") Then
-            updates_ini = My.Computer.FileSystem.ReadAllText("updates.ini").ToString.Split(Environment.NewLine + Environment.NewLine)
+            updates_ini = My.Computer.FileSystem.ReadAllText("updates.ini").ToString.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
 
             updates_ini_version = Split(updates_ini(0), "version=")
             compare = updates_ini_version(1)
 
-            If compare < My.Application.Info.Version.ToString Then
+            If New Version(compare) < My.Application.Info.Version Then
                 MsgBox("Your version: " + My.Application.Info.Version.ToString + Environment.NewLine + _
                        "Current released version: " + compare + Environment.NewLine + _
                        Environment.NewLine + "Your version is newer than the one released, no update required", MsgBoxStyle.Exclamation)
                 My.Computer.FileSystem.DeleteFile("updates.ini")
             End If
 
-            If compare = My.Application.Info.Version.ToString Then
+            If New Version(compare) = My.Application.Info.Version Then
                 MsgBox("Your version: " + My.Application.Info.Version.ToString + Environment.NewLine + _
                        "Current released version: " + compare + Environment.NewLine + _
                        Environment.NewLine + "This program is up to date!", MsgBoxStyle.Exclamation)
@@ -56,7 +62,7 @@ Public NotInheritable Class AboutBox1
             End If
 
 
-            If compare > My.Application.Info.Version.ToString Then
+            If New Version(compare) > My.Application.Info.Version Then
                 Dim msgDialog As MsgBoxResult
                 msgDialog = MsgBox("Your version: " + My.Application.Info.Version.ToString + Environment.NewLine + _
                                     "Current released version: " + compare + Environment.NewLine + _
@@ -66,7 +72,13 @@ Public NotInheritable Class AboutBox1
 
                 If msgDialog = MsgBoxResult.Yes Then
                     downloadURL = Split(updates_ini(1), "url=")
-                    My.Computer.Network.DownloadFile(downloadURL(1), "new-Thumbnail and Preview Generator GUI.exe", "UPDATE_USER_PLACEHOLDER", "UPDATE_PASSWORD_PLACEHOLDER", True, 100000, True)
+                    Try
+                        My.Computer.Network.DownloadFile(downloadURL(1), "new-Thumbnail and Preview Generator GUI.exe", "UPDATE_USER_PLACEHOLDER", "UPDATE_PASSWORD_PLACEHOLDER", True, 100000, True, FileIO.UICancelOption.DoNothing)
+                    Catch ex As System.Net.WebException
+                        MsgBox("The update could not be downloaded." + Environment.NewLine + ex.Message, MsgBoxStyle.Critical)
+                        Button1.Enabled = True
+                        Exit Sub
+                    End Try
 
                     If My.Computer.FileSystem.FileExists("new-Thumbnail and Preview Generator GUI.exe") Then
 

@@ -231,7 +231,8 @@ Public Class Form1
             End If
         Next
 
-        If autoStartConversion = 1 Then
+        ' A folder picked from the browser has already converted and closed the form.
+        If autoStartConversion = 1 And Not IsDisposed Then
             convertFiles()
         End If
     End Sub
@@ -337,6 +338,7 @@ Public Class Form1
                         End If
                     End If
                 Else
+                    thumbsExists = False
                     My.Computer.FileSystem.CreateDirectory(TextBox1.Text & "\previews_and_thumbnails")
                 End If
 
@@ -509,6 +511,7 @@ Public Class Form1
                                     ' Waiting matters: the BMPs must exist before the thumbnail
                                     ' step reads them, and the steps share one output folder.
                                     applyJPGFix.WaitForExit()
+                                    currentConversion = currentConversion + 1
                                 End If
                             End If
 
@@ -615,6 +618,7 @@ Public Class Form1
                                         ' executable.
                                         Dim applyJPGFix As Process = Process.Start(irfanViewAlternatePath, JPGFIX)
                                         applyJPGFix.WaitForExit()
+                                        currentConversion = currentConversion + 1
                                     End If
                                 End If
                                 If Dialog1.Visible Then

@@ -126,14 +126,17 @@ Public Class ConversionTests
         Assert.Contains("are using is: " & Decimal.Truncate(IO.Directory.GetFiles(Output(pictures)).Sum(Function(file) New IO.FileInfo(file).Length) / 1024 * 100) / 100 & " Kilo Bytes (KB).", driver.Messages(1))
     End Sub
 
+    ' "?" takes the folder from the browser, once.
     <Theory>
-    <InlineData("/launch /silent=overwrite", "have been overwritten.")>
-    <InlineData("/start /s=b", "have been restored by backups.")>
+    <InlineData("/launch /silent=overwrite /t=ter /jpg ", "have been overwritten.")>
+    <InlineData("/start /s=b /t=ter /jpg ", "have been restored by backups.")>
+    <InlineData("/start /s=o /t=ter /jpg /f=?", "have been overwritten.")>
     Public Sub AutoStartConvertsInTheProgressWindowAndCloses(ByVal switches As String, ByVal result As String)
         NewWorkFolder(irfanView:=True)
         Dim pictures As String = PicturesWithOldOutput()
-        Dim printed As String = RunWithSwitches(switches & " /t=ter /jpg " & Switch(pictures), "")
+        Dim printed As String = If(switches.EndsWith("?"), RunWithSwitches(switches, pictures), RunWithSwitches(switches & Switch(pictures), ""))
 
+        Assert.DoesNotContain("Exception", printed)
         Assert.DoesNotContain("There might already be", printed)
         Assert.Contains("already existed or " & result, printed)
         Assert.Contains("progress: Dialog1: Done! 100", printed)

@@ -16,11 +16,13 @@ Public Class UpdateTests
         Return Driver.OwnForms().OfType(Of AboutBox1)().Single()
     End Function
 
-    ' Releases the version on the server, then clicks About and Check for Updates.
-    Private Shared Function CheckForUpdates(ByVal version As String, ByVal afterwards As Action(Of AboutBox1), ParamArray answers() As Object) As Driver
+    ' Releases the version on the server (its release file only when released), then clicks About
+    ' and Check for Updates. A blank line parts the version from the url.
+    Private Shared Function CheckForUpdates(ByVal version As String, ByVal released As Boolean, ByVal afterwards As Action(Of AboutBox1), ParamArray answers() As Object) As Driver
         NewWorkFolder(irfanView:=True)
-        IO.File.WriteAllText(IO.Path.Combine(served, "checkingForUpdates", "updates.ini"), "version=" & version & vbLf & "url=http://updates.example/downloads/release.exe" & vbLf)
-        IO.File.WriteAllText(IO.Path.Combine(served, "downloads", "release.exe"), "release " & version)
+        IO.File.WriteAllText(IO.Path.Combine(served, "checkingForUpdates", "updates.ini"), "version=" & version & vbLf & vbLf & "url=http://updates.example/downloads/release.exe" & vbLf)
+        IO.File.Delete(IO.Path.Combine(served, "downloads", "release.exe"))
+        If released Then IO.File.WriteAllText(IO.Path.Combine(served, "downloads", "release.exe"), "release " & version)
         Return Driver.Run(Sub(form)
                               form.Button3.PerformClick()
                               About().Button1.PerformClick()
@@ -32,17 +34,19 @@ Public Class UpdateTests
     <InlineData("2.0.0.0", "This program is up to date!")>
     <InlineData("1.9.0.0", "Your version is newer than the one released, no update required")>
     Public Sub NoUpdateForTheSameOrAnOlderRelease(ByVal version As String, ByVal verdict As String)
-        Dim driver As Driver = CheckForUpdates(version, Sub(about) Return)
+        Dim driver As Driver = CheckForUpdates(version, True, Sub(about) Return)
 
         Assert.Equal({"Your version: 2.0.0.0" & Environment.NewLine & "Current released version: " & version & Environment.NewLine & Environment.NewLine & verdict}, driver.Messages)
         Assert.False(IO.File.Exists("updates.ini"))
         Assert.Null(driver.Failure)
     End Sub
 
-    <Fact>
-    Public Sub DecliningANewerReleaseEnablesTheButtonAgain()
+    <Theory>
+    <InlineData("2.0.0.1")>
+    <InlineData("10.0.0.0")>
+    Public Sub DecliningANewerReleaseEnablesTheButtonAgain(ByVal version As String)
         Dim enabled As Boolean = False
-        Dim driver As Driver = CheckForUpdates("2.0.0.1", Sub(about) enabled = about.Button1.Enabled, DialogResult.No)
+        Dim driver As Driver = CheckForUpdates(version, True, Sub(about) enabled = about.Button1.Enabled, DialogResult.No)
 
         Assert.EndsWith("There is an update available, do you want to download and install it?", driver.Messages.Single())
         Assert.True(enabled)
@@ -51,7 +55,7 @@ Public Class UpdateTests
 
     <Fact>
     Public Sub AcceptingANewerReleaseDownloadsItAndWritesTheUpdater()
-        Dim driver As Driver = CheckForUpdates("2.0.0.1", Sub(about) Return, DialogResult.Yes)
+        Dim driver As Driver = CheckForUpdates("2.0.0.1", True, Sub(about) Return, DialogResult.Yes)
 
         Assert.Equal("release 2.0.0.1", IO.File.ReadAllText("new-Thumbnail and Preview Generator GUI.exe"))
         Dim lines As String() = IO.File.ReadAllLines("update.bat")
@@ -59,6 +63,28 @@ Public Class UpdateTests
         Assert.Contains("ren ""new-Thumbnail and Preview Generator GUI.exe"" ""Thumbnail and Preview Generator GUI.exe""", lines)
         ' Starting update.bat needs Windows' command interpreter, which Mono does not have.
         Assert.IsType(Of ComponentModel.Win32Exception)(driver.Failure)
+    End Sub
+
+    ' The server down fails the check; a release missing from the server fails its download.
+    <Theory>
+    <InlineData(True, "The update server could not be reached.")>
+    <InlineData(False, "The update could not be downloaded.")>
+    Public Sub AFailedDownloadIsShownAndEnablesTheButtonAgain(ByVal serverDown As Boolean, ByVal shown As String)
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Dim closed As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        closed.Start()
+        If serverDown Then Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & CType(closed.LocalEndpoint, Net.IPEndPoint).Port)
+        closed.Stop()
+        Dim enabled As Boolean = False
+        Try
+            Dim driver As Driver = CheckForUpdates("2.0.0.1", False, Sub(about) enabled = about.Button1.Enabled, If(serverDown, DialogResult.OK, DialogResult.Yes))
+
+            Assert.StartsWith(shown, driver.Messages.Last())
+            Assert.True(enabled)
+            Assert.Null(driver.Failure)
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+        End Try
     End Sub
 
     <Fact>

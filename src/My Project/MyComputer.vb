@@ -18,8 +18,8 @@ Namespace My
     Friend Class MyNetwork
         Inherits Microsoft.VisualBasic.Devices.Network
 
-        Public Overloads Sub DownloadFile(ByVal address As String, ByVal destinationFileName As String, ByVal userName As String, ByVal password As String, ByVal showUI As Boolean, ByVal connectionTimeout As Integer, ByVal overwrite As Boolean)
-            MyBase.DownloadFile(address, destinationFileName, userName, password, False, connectionTimeout, overwrite)
+        Public Overloads Sub DownloadFile(ByVal address As String, ByVal destinationFileName As String, ByVal userName As String, ByVal password As String, ByVal showUI As Boolean, ByVal connectionTimeout As Integer, ByVal overwrite As Boolean, ByVal onUserCancel As FileIO.UICancelOption)
+            MyBase.DownloadFile(address, destinationFileName, userName, password, False, connectionTimeout, overwrite, onUserCancel)
         End Sub
 
     End Class
