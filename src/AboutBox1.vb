@@ -2,7 +2,7 @@ Public NotInheritable Class AboutBox1
 
     Private updates_ini As Array
     Private updates_ini_version As Array
-    Private compare As String
+    Private releasedVersion As String
     Private downloadURL As Array
 
     Private Sub AboutBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -45,27 +45,27 @@ Public NotInheritable Class AboutBox1
             updates_ini = My.Computer.FileSystem.ReadAllText("updates.ini").ToString.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
 
             updates_ini_version = Split(updates_ini(0), "version=")
-            compare = updates_ini_version(1)
+            releasedVersion = updates_ini_version(1)
 
-            If New Version(compare) < My.Application.Info.Version Then
+            If New Version(releasedVersion) < My.Application.Info.Version Then
                 MsgBox("Your version: " + My.Application.Info.Version.ToString + Environment.NewLine + _
-                       "Current released version: " + compare + Environment.NewLine + _
+                       "Current released version: " + releasedVersion + Environment.NewLine + _
                        Environment.NewLine + "Your version is newer than the one released, no update required", MsgBoxStyle.Exclamation)
                 My.Computer.FileSystem.DeleteFile("updates.ini")
             End If
 
-            If New Version(compare) = My.Application.Info.Version Then
+            If New Version(releasedVersion) = My.Application.Info.Version Then
                 MsgBox("Your version: " + My.Application.Info.Version.ToString + Environment.NewLine + _
-                       "Current released version: " + compare + Environment.NewLine + _
+                       "Current released version: " + releasedVersion + Environment.NewLine + _
                        Environment.NewLine + "This program is up to date!", MsgBoxStyle.Exclamation)
                 My.Computer.FileSystem.DeleteFile("updates.ini")
             End If
 
 
-            If New Version(compare) > My.Application.Info.Version Then
+            If New Version(releasedVersion) > My.Application.Info.Version Then
                 Dim msgDialog As MsgBoxResult
                 msgDialog = MsgBox("Your version: " + My.Application.Info.Version.ToString + Environment.NewLine + _
-                                    "Current released version: " + compare + Environment.NewLine + _
+                                    "Current released version: " + releasedVersion + Environment.NewLine + _
                                     Environment.NewLine + "There is an update available, do you want to download and install it?", _
                                     MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo)
                 My.Computer.FileSystem.DeleteFile("updates.ini")
@@ -101,9 +101,9 @@ Public NotInheritable Class AboutBox1
                         writer.WriteLine("echo. Launching the updated file..")
                         writer.WriteLine("ping localhost -n 2 > nul")
                         writer.Close()
-                        Dim updatedfile As Process = Diagnostics.Process.Start("update.bat")
+                        Dim updater As Process = Diagnostics.Process.Start("update.bat")
                         writer = My.Computer.FileSystem.OpenTextFileWriter("update.bat", True)
-                        writer.WriteLine(Chr(34) + "Thumbnail and Preview Generator GUI.exe" + Chr(34) + " " + "/updated=" + updatedfile.Id.ToString)
+                        writer.WriteLine(Chr(34) + "Thumbnail and Preview Generator GUI.exe" + Chr(34) + " " + "/updated=" + updater.Id.ToString)
                         writer.Close()
                         Form1.Close()
                     End If

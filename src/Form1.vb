@@ -5,7 +5,7 @@ Public Class Form1
     Public convertBMP As Integer = "0"
     Public convertPNG As Integer = "0"
     Public currentConversion As Integer = 0
-    Public timer1timer As Integer = 1
+    Public timer1Ticks As Integer = 1
     Public totalConversions As Integer = 0
 
     'String Variables
@@ -224,8 +224,8 @@ Public Class Form1
                 args(counter) = LTrim(Replace(args(counter).ToString, "updated=", " "))
                 ' The value must be the numeric id of a running process; GetProcessById throws if
                 ' no such process exists.
-                Dim updaterID As Process = Process.GetProcessById(args(counter))
-                updaterID.Kill()
+                Dim updater As Process = Process.GetProcessById(args(counter))
+                updater.Kill()
                 ' update.bat is looked up relative to the working directory.
                 My.Computer.FileSystem.DeleteFile("update.bat")
             End If
@@ -245,8 +245,8 @@ Public Class Form1
         If errorType = "irfanViewNotFound" Then
             ' Offers to locate i_view32.exe. A chosen path is kept in irfanViewAlternatePath and
             ' used for every later conversion.
-            Dim Answere As MsgBoxResult = MsgBox("i_view32.exe not found!!" & Environment.NewLine & "Do you want to search for it?", MsgBoxStyle.Critical Or MsgBoxStyle.YesNo)
-            If Answere = MsgBoxResult.Yes Then
+            Dim answer As MsgBoxResult = MsgBox("i_view32.exe not found!!" & Environment.NewLine & "Do you want to search for it?", MsgBoxStyle.Critical Or MsgBoxStyle.YesNo)
+            If answer = MsgBoxResult.Yes Then
                 OpenFileDialog1.FileName = "i_view32.exe"
                 If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                     irfanViewAlternatePath = OpenFileDialog1.FileName
@@ -346,12 +346,12 @@ Public Class Form1
                 countExistingThumbnails = My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails", FileIO.SearchOption.SearchTopLevelOnly, "thumb-*")
                 countExistingPreviews = My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails", FileIO.SearchOption.SearchTopLevelOnly, "prev-*")
                 'Gets file sizes from all the thumbnails and previews already in that folder before any conversion
-                Dim getExistingFileSize As String
+                Dim existingFilePath As String
                 ' Reset because the field keeps its value from the previous run. Every top-level
                 ' file in the output folder counts, not only thumb- and prev- files.
                 totalExistingFileSize = 0
-                For Each getExistingFileSize In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\")
-                    totalExistingFileSize = totalExistingFileSize + My.Computer.FileSystem.GetFileInfo(getExistingFileSize).Length
+                For Each existingFilePath In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\")
+                    totalExistingFileSize = totalExistingFileSize + My.Computer.FileSystem.GetFileInfo(existingFilePath).Length
                 Next
 
                 ' Each extension costs two steps, thumbnail and preview, plus one for the JPG fix;
@@ -485,7 +485,7 @@ Public Class Form1
                                     ' into BMPs inside the output folder. The thumbnail and
                                     ' preview commands then read those BMPs instead of the
                                     ' originals, and $N keeps the same output names.
-                                    Dim JPGFIX As String = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /aspectratio /resample /convert=""" & TextBox1.Text & "\previews_and_thumbnails\$N.bmp"""
+                                    Dim jpgFixCMD As String = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /aspectratio /resample /convert=""" & TextBox1.Text & "\previews_and_thumbnails\$N.bmp"""
                                     thumbCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
                                     previewCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
 
@@ -507,7 +507,7 @@ Public Class Form1
                                         If totalConversions = 3 Then ProgressBar.Value = ProgressBar.Value + 33
 
                                     End If
-                                    Dim applyJPGFix As Process = Process.Start("i_view32.exe", JPGFIX)
+                                    Dim applyJPGFix As Process = Process.Start("i_view32.exe", jpgFixCMD)
                                     ' Waiting matters: the BMPs must exist before the thumbnail
                                     ' step reads them, and the steps share one output folder.
                                     applyJPGFix.WaitForExit()
@@ -593,7 +593,7 @@ Public Class Form1
 
                                 If extension = "jpg" Then
                                     If enableJPGFix Then
-                                        Dim JPGFIX As String = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /aspectratio /resample /convert=""" & TextBox1.Text & "\previews_and_thumbnails\$N.bmp"""
+                                        Dim jpgFixCMD As String = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /aspectratio /resample /convert=""" & TextBox1.Text & "\previews_and_thumbnails\$N.bmp"""
                                         thumbCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
                                         previewCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
 
@@ -616,7 +616,7 @@ Public Class Form1
                                         End If
                                         ' Same JPG-fix sequence as above, using the located
                                         ' executable.
-                                        Dim applyJPGFix As Process = Process.Start(irfanViewAlternatePath, JPGFIX)
+                                        Dim applyJPGFix As Process = Process.Start(irfanViewAlternatePath, jpgFixCMD)
                                         applyJPGFix.WaitForExit()
                                         currentConversion = currentConversion + 1
                                     End If
@@ -698,28 +698,28 @@ Public Class Form1
                 Dim countThumbnails As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails", FileIO.SearchOption.SearchTopLevelOnly, "thumb-*")
                 Dim countPreviews As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails", FileIO.SearchOption.SearchTopLevelOnly, "prev-*")
                 Dim totalFileSize As Decimal
-                Dim getFileSize As String
+                Dim filePath As String
                 totalFileSize = 0
-                For Each getFileSize In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\")
-                    totalFileSize = totalFileSize + My.Computer.FileSystem.GetFileInfo(getFileSize).Length
+                For Each filePath In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\")
+                    totalFileSize = totalFileSize + My.Computer.FileSystem.GetFileInfo(filePath).Length
                 Next
-                Dim incrementalSpace As String = "Bytes (B)."
+                Dim sizeUnit As String = "Bytes (B)."
                 ' Both totals are divided by the same factor so they stay in one unit. For
                 ' example, 3,500,000 bytes becomes 3417.96 KB and then 3.33 MB.
                 If totalFileSize > 1024 Then
                     totalFileSize = totalFileSize / 1024
                     totalExistingFileSize = totalExistingFileSize / 1024
-                    incrementalSpace = " Kilo Bytes (KB)."
+                    sizeUnit = " Kilo Bytes (KB)."
                 End If
                 If totalFileSize > 1024 Then
                     totalFileSize = totalFileSize / 1024
                     totalExistingFileSize = totalExistingFileSize / 1024
-                    incrementalSpace = " Mega Bytes (MB)."
+                    sizeUnit = " Mega Bytes (MB)."
                 End If
                 If totalFileSize > 1024 Then
                     totalFileSize = totalFileSize / 1024
                     totalExistingFileSize = totalExistingFileSize / 1024
-                    incrementalSpace = " Giga Bytes (GB)."
+                    sizeUnit = " Giga Bytes (GB)."
                 End If
 
 
@@ -792,34 +792,34 @@ Public Class Form1
                             MsgBox("Conversion successful! - The results:" & Environment.NewLine & Environment.NewLine & Environment.NewLine &
                                    countExistingThumbnails.Count & " Thumbnail(s) and " & countExistingPreviews.Count & " Preview(s) already existed or " & overwrittenOrBackedUp & Environment.NewLine &
                                    countThumbnails.Count - countExistingThumbnails.Count & " Thumbnail(s) and " & countPreviews.Count - countExistingPreviews.Count & " Preview(s) have been newly added." & Environment.NewLine &
-                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & incrementalSpace & Environment.NewLine &
-                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & incrementalSpace, MsgBoxStyle.Information)
+                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & sizeUnit & Environment.NewLine &
+                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & sizeUnit, MsgBoxStyle.Information)
                         Else
                             MsgBox("Conversion successful! - The results:" & Environment.NewLine & Environment.NewLine & Environment.NewLine &
                                    countExistingThumbnails.Count & " Thumbnail(s) and " & countExistingPreviews.Count & " Preview(s) already existed or " & overwrittenOrBackedUp & Environment.NewLine &
                                    countThumbnails.Count - countExistingThumbnails.Count & " Thumbnail(s) and " & countExistingPreviews.Count - countPreviews.Count & " Preview(s) have been newly added." & Environment.NewLine &
-                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & incrementalSpace & Environment.NewLine &
-                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & incrementalSpace, MsgBoxStyle.Information)
+                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & sizeUnit & Environment.NewLine &
+                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & sizeUnit, MsgBoxStyle.Information)
                         End If
                     Else
                         If countPreviews.Count > countExistingPreviews.Count Then
                             MsgBox("Conversion successful! - The results:" & Environment.NewLine & Environment.NewLine & Environment.NewLine &
                                    countExistingThumbnails.Count & " Thumbnail(s) and " & countExistingPreviews.Count & " Preview(s) already existed or " & overwrittenOrBackedUp & Environment.NewLine &
                                    countExistingThumbnails.Count - countThumbnails.Count & " Thumbnail(s) and " & countPreviews.Count - countExistingPreviews.Count & " Preview(s) have been newly added." & Environment.NewLine &
-                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & incrementalSpace & Environment.NewLine &
-                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & incrementalSpace, MsgBoxStyle.Information)
+                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & sizeUnit & Environment.NewLine &
+                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & sizeUnit, MsgBoxStyle.Information)
                         Else
                             MsgBox("Conversion successful! - The results:" & Environment.NewLine & Environment.NewLine & Environment.NewLine &
                                    countExistingThumbnails.Count & " Thumbnail(s) and " & countExistingPreviews.Count & " Preview(s) already existed or " & overwrittenOrBackedUp & Environment.NewLine &
                                    countExistingThumbnails.Count - countThumbnails.Count & " Thumbnail(s) and " & countExistingPreviews.Count - countPreviews.Count & " Preview(s) have been newly added." & Environment.NewLine &
-                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & incrementalSpace & Environment.NewLine &
-                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & incrementalSpace, MsgBoxStyle.Information)
+                                   Environment.NewLine & "The total disk space the newly added Thumbnail(s) and Preview(s) are using is: " & totalFileSizeGrowth.ToString & sizeUnit & Environment.NewLine &
+                                   "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & sizeUnit, MsgBoxStyle.Information)
                         End If
                     End If
                 Else
                     MsgBox("Conversion successful! - The results:" & Environment.NewLine & Environment.NewLine & Environment.NewLine &
                            countThumbnails.Count & " Thumbnail(s) and " & countPreviews.Count & " Preview(s) have been created." & Environment.NewLine & Environment.NewLine &
-                           "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & incrementalSpace, MsgBoxStyle.Information)
+                           "The total disk space the Thumbnail(s) and Preview(s) are using is: " & totalFileSize.ToString & sizeUnit, MsgBoxStyle.Information)
                 End If
                 ' Nothing sets both counters to 0, which the additive step count above depends on.
                 totalConversions = Nothing
@@ -937,12 +937,12 @@ closeCheck:
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' After 20 ticks the timer stops itself and resets its counter, so re-enabling it counts
         ' from 1 again.
-        If timer1timer = 20 Then
-            timer1timer = 1
+        If timer1Ticks = 20 Then
+            timer1Ticks = 1
             Timer1.Enabled = False
 
         Else
-            timer1timer = timer1timer + 1
+            timer1Ticks = timer1Ticks + 1
         End If
     End Sub
 
