@@ -15,7 +15,7 @@ Public NotInheritable Class AboutBox1
         End If
         Me.Text = String.Format("About {0}", applicationTitle)
         ' Initialize all of the text displayed on the About Box.
-        Me.LabelVersion.Text = String.Format(My.Application.Info.Version.ToString)
+        Me.LabelVersion.Text = My.Application.Info.Version.ToString
         Me.TextBoxDescription.Text = "This program has been created specially for the use of creating Thumbnails and Previews from images to be shown at your personal fileserver." + Environment.NewLine + Environment.NewLine + "'HFS Terayon' (Created by Red Kite) and 'Thunderchicken of Glory' (Created by Night Owl) are both templates for Http File Server." + Environment.NewLine + Environment.NewLine + "Http File Server (HFS) can be downloaded at http://www.rejetto.com/hfs; both templates can be downloaded using the HFS Forum located at http://www.rejetto.com/forum." + Environment.NewLine + Environment.NewLine + "The author of the external program, IrfanView v4.00, that this program is using to create the actual images, gave Permission to distribute the file along with the Thumbnail and Preview Generator. IrfanView can be downloaded at http://www.irfanview.com." + Environment.NewLine + Environment.NewLine + "This program may be used and distributed as long as Credits for both this program and IrfanView will be given."
 
 
@@ -42,7 +42,7 @@ Public NotInheritable Class AboutBox1
         End Try
 
         If My.Computer.FileSystem.FileExists("updates.ini") Then
-            updates_ini = My.Computer.FileSystem.ReadAllText("updates.ini").ToString.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
+            updates_ini = My.Computer.FileSystem.ReadAllText("updates.ini").Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
 
             updates_ini_version = Split(updates_ini(0), "version=")
             releasedVersion = updates_ini_version(1)
@@ -82,7 +82,7 @@ Public NotInheritable Class AboutBox1
 
                     If My.Computer.FileSystem.FileExists("new-Thumbnail and Preview Generator GUI.exe") Then
 
-                        If My.Computer.FileSystem.FileExists("update.bat") = True Then
+                        If My.Computer.FileSystem.FileExists("update.bat") Then
                             My.Computer.FileSystem.DeleteFile("update.bat")
                         End If
                         Dim writer As System.IO.StreamWriter

@@ -1,9 +1,9 @@
 Public Class Form1
     'Counter Integers
     Public autoStartConversion As Integer = 0
-    Public convertJPG As Integer = "0"
-    Public convertBMP As Integer = "0"
-    Public convertPNG As Integer = "0"
+    Public convertJPG As Integer = 0
+    Public convertBMP As Integer = 0
+    Public convertPNG As Integer = 0
     Public currentConversion As Integer = 0
     Public timer1Ticks As Integer = 1
     Public totalConversions As Integer = 0
@@ -63,7 +63,7 @@ Public Class Form1
         For counter As Integer = 1 To args.Length - 1
             ' Only trailing blanks are trimmed, so "/ tq=80" with a space after the slash matches
             ' no switch.
-            args(counter) = (LCase(RTrim((args(counter)))))
+            args(counter) = LCase(RTrim(args(counter)))
             If args(counter) = "jpgfix" Then
                 jpgFix.Visible = True
                 enableJPGFix = True
@@ -90,7 +90,7 @@ Public Class Form1
                 args(counter) = LTrim(Replace(args(counter).ToString, "thumbnailquality=", " "))
                 ' The string is compared as a number. The value must be numeric and at least 0;
                 ' anything above 100 is capped at 100.
-                If args(counter) > 100 Then args(counter) = (100)
+                If args(counter) > 100 Then args(counter) = 100
                 thumbnailQuality.Text = args(counter)
                 ' The slider counts in steps of 5 from 0 to 20, so 80 gives position 16 and 100
                 ' gives 20. The division rounds a value that is not a multiple of 5, e.g. 72 gives
@@ -101,7 +101,7 @@ Public Class Form1
             If args(counter).ToString.StartsWith("tq=") Then
                 ' Same as the long form above, including the 0 to 100 range.
                 args(counter) = LTrim(Replace(args(counter).ToString, "tq=", " "))
-                If args(counter) > 100 Then args(counter) = (100)
+                If args(counter) > 100 Then args(counter) = 100
                 thumbnailQuality.Text = args(counter)
                 TrackBar1.Value = CInt(args(counter)) / 5
             End If
@@ -109,7 +109,7 @@ Public Class Form1
             'Automatically sets the preview quality.
             If args(counter).ToString.StartsWith("previewquality=") Then
                 args(counter) = LTrim(Replace(args(counter).ToString, "previewquality=", " "))
-                If args(counter) > 100 Then args(counter) = (100)
+                If args(counter) > 100 Then args(counter) = 100
                 previewQuality.Text = args(counter)
                 ' Same slider mapping as the thumbnail slider: 60 gives position 12.
                 TrackBar2.Value = CInt(args(counter)) / 5
@@ -117,7 +117,7 @@ Public Class Form1
             'Short version
             If args(counter).ToString.StartsWith("pq=") Then
                 args(counter) = LTrim(Replace(args(counter).ToString, "pq=", " "))
-                If args(counter) > 100 Then args(counter) = (100)
+                If args(counter) > 100 Then args(counter) = 100
                 previewQuality.Text = args(counter)
                 TrackBar2.Value = CInt(args(counter)) / 5
             End If
@@ -299,9 +299,8 @@ Public Class Form1
         ElseIf TextBox1.Text.Length = 0 Then
             errorMessage("noFolderSelected")
         ElseIf My.Computer.FileSystem.DirectoryExists(TextBox1.Text) Then
-            ' The flags are Integers compared to "0" through conversion; a flag counts as selected
-            ' only when it is exactly 1.
-            Dim noExtensionSelected As Boolean = convertJPG = "0" And convertBMP = "0" And convertPNG = "0"
+            ' A flag counts as selected only when it is exactly 1.
+            Dim noExtensionSelected As Boolean = convertJPG = 0 And convertBMP = 0 And convertPNG = 0
             If noExtensionSelected Then
                 errorMessage("noFileExtensionsSelected")
             Else
@@ -324,8 +323,7 @@ Public Class Form1
                     ' With a silent switch no prompt appears, and backupsCreated keeps whatever
                     ' the switch set.
                     If Not doNotShowMessageBox Then
-                        Dim backupSelection As MsgBoxResult = Nothing
-                        backupSelection = MsgBox("There might already be thumbnails and previews present in this folder, do you want to create backups from the original files?" & Environment.NewLine &
+                        Dim backupSelection As MsgBoxResult = MsgBox("There might already be thumbnails and previews present in this folder, do you want to create backups from the original files?" & Environment.NewLine &
                                                  "(If you press No, the old files will be overwritten.)", MsgBoxStyle.Question Or MsgBoxStyle.Critical Or MsgBoxStyle.YesNoCancel)
                         ' Yes moves existing files aside first, No lets new files overwrite them,
                         ' and Cancel skips the whole conversion.
@@ -432,16 +430,16 @@ Public Class Form1
                 ' Extensions are processed in the fixed order jpg, bmp, png.
                 For convertLoop = 1 To 3
                     If convertLoop = 1 Then
-                        extension = ("jpg")
+                        extension = "jpg"
                     End If
                     If convertLoop = 2 Then
-                        extension = ("bmp")
+                        extension = "bmp"
                     End If
                     If convertLoop = 3 Then
-                        extension = ("png")
+                        extension = "png"
                     End If
                     If convertLoop = Not 1 & convertLoop = Not 2 & convertLoop = Not 3 Then
-                        extension = ("nothing")
+                        extension = "nothing"
                     End If
 
                     If extension = "jpg" Then
@@ -465,14 +463,14 @@ Public Class Form1
                             convert = False
                         End If
                     End If
-                    If convert = True Then
+                    If convert Then
 
                         ' The output name is "thumb-" or "prev-" plus the source name and its
                         ' extension, then ".jpg", e.g. "thumb-a.png.jpg". This keeps a.jpg and
                         ' a.png from producing the same file. The prefixes must match the
                         ' "thumb-*" and "prev-*" patterns used for counting.
-                        thumbCMD = """" & TextBox1.Text & "\*." & extension & """ /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
-                        previewCMD = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
+                        thumbCMD = """" & TextBox1.Text & "\*." & extension & """ /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
+                        previewCMD = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
                         ' The copy in the working directory takes precedence over one located by
                         ' the user. The Else branch repeats this block with
                         ' irfanViewAlternatePath, so changes must be made in both.
@@ -486,8 +484,8 @@ Public Class Form1
                                     ' preview commands then read those BMPs instead of the
                                     ' originals, and $N keeps the same output names.
                                     Dim jpgFixCMD As String = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /aspectratio /resample /convert=""" & TextBox1.Text & "\previews_and_thumbnails\$N.bmp"""
-                                    thumbCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
-                                    previewCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
+                                    thumbCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
+                                    previewCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
 
                                     If Dialog1.Visible Then
                                         Dialog1.progressLabel.Text = "  Applying the jpg fix - " & currentConversion & "/" & totalConversions & "                "
@@ -583,7 +581,7 @@ Public Class Form1
                                     ' top-level .bmp in the output folder is deleted, whatever
                                     ' created it.
                                     For Each deleteBMP As String In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\", FileIO.SearchOption.SearchTopLevelOnly, "*.bmp")
-                                        My.Computer.FileSystem.DeleteFile(deleteBMP.ToString)
+                                        My.Computer.FileSystem.DeleteFile(deleteBMP)
                                     Next
                                 End If
                             End If
@@ -594,8 +592,8 @@ Public Class Form1
                                 If extension = "jpg" Then
                                     If enableJPGFix Then
                                         Dim jpgFixCMD As String = """" & TextBox1.Text & "\*." & extension & """ /silent " & previewSettings & " /aspectratio /resample /convert=""" & TextBox1.Text & "\previews_and_thumbnails\$N.bmp"""
-                                        thumbCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
-                                        previewCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text.ToString & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
+                                        thumbCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & thumbSettings & " /resample /jpgq=" & thumbnailQuality.Text & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\thumb-$N." & extension & ".jpg"""
+                                        previewCMD = """" & TextBox1.Text & "\previews_and_thumbnails\*.bmp"" /silent " & previewSettings & " /resample /jpgq=" & previewQuality.Text & " /aspectratio /convert=""" & TextBox1.Text & "\previews_and_thumbnails\prev-$N." & extension & ".jpg"""
 
                                         If Dialog1.Visible Then
                                             Dialog1.progressLabel.Text = "  Applying the jpg fix - " & currentConversion & "/" & totalConversions & "                "
@@ -681,7 +679,7 @@ Public Class Form1
                                 If extension = "jpg" Then
                                     If enableJPGFix Then
                                         For Each deleteBMP As String In My.Computer.FileSystem.GetFiles(TextBox1.Text & "\previews_and_thumbnails\", FileIO.SearchOption.SearchTopLevelOnly, "*.bmp")
-                                            My.Computer.FileSystem.DeleteFile(deleteBMP.ToString)
+                                            My.Computer.FileSystem.DeleteFile(deleteBMP)
                                         Next
                                     End If
                                 End If
@@ -777,7 +775,6 @@ Public Class Form1
                 End If
                 If thumbsExists Then
                     Dim totalFileSizeGrowth As Decimal
-                    totalFileSizeGrowth = Nothing
                     ' The growth is shown as an absolute difference.
                     If totalFileSize > totalExistingFileSize Then
                         totalFileSizeGrowth = totalFileSize - totalExistingFileSize
